@@ -329,7 +329,7 @@ Public Class Form1
                 End If
 
                 ' An unattended run always exits, whether or not a mail was sent.
-                Application.Exit()
+                System.Windows.Forms.Application.Exit()
             End If
         End If
     End Sub
