@@ -75,6 +75,25 @@ Public Class TestyForm1
         Assert.Equal("Koniec przeliczania.", Forma.TSL_Status.Text)
     End Sub
 
+    ' A company whose database cannot be read lists no limits, logs the error and stops no other.
+    <Fact>
+    Public Sub Firma_bez_bazy_nie_wstrzymuje_przeliczania_innych()
+        _Czy_Wersja_Demo = False
+        Sql(Konfiguracja, "INSERT INTO CDN.Bazy (Baz_Nazwa, Baz_NazwaBazy) VALUES ('ARCHIWUM', 'cdn_archiwum')")
+        Try
+            Zapisz("Kod limitu^UW", "Tak", "cdn_demo")
+            Dim Forma = Otworz()
+            Assert.Equal(0, Forma.DGV_Limity.Rows.Count)
+            Kliknij(Forma.DGV_Bazy, 0)
+            Kliknij(Forma.DGV_Bazy, 1)
+            Forma.Button_Zapisz.PerformClick()
+            Assert.Equal("1/1/0:2 2/1/0:2 4/1/0:2", Przeliczone("cdn_demo"))
+            Assert.Contains("cdn_archiwum", LOG())
+        Finally
+            Sql(Konfiguracja, "DELETE FROM CDN.Bazy WHERE Baz_Nazwa = 'ARCHIWUM'")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Bez_licencji_nic_nie_jest_przeliczane()
         Dim Forma = Otworz()
