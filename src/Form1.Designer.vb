@@ -147,6 +147,7 @@ Partial Class Form1
         '
         Me.DGV_LBN_check.HeaderText = ""
         Me.DGV_LBN_check.Name = "DGV_LBN_check"
+        Me.DGV_LBN_check.ReadOnly = True
         Me.DGV_LBN_check.Width = 5
         '
         'DGV_LNB_LnbId
@@ -285,6 +286,7 @@ Partial Class Form1
         '
         Me.DGV_Bazy_Check.HeaderText = ""
         Me.DGV_Bazy_Check.Name = "DGV_Bazy_Check"
+        Me.DGV_Bazy_Check.ReadOnly = True
         Me.DGV_Bazy_Check.Width = 5
         '
         'DGV_Bazy_Akronim
