@@ -10,9 +10,7 @@ Public Module JK_CFG
     End Enum
 
     Public Sub JK_CFG_Zapisz(Nazwa As String, Wartosc As String, Baza As String, Opcja4 As Object, Opcja5 As Object, Opcja6 As Object, Opcja7 As Object, Opcja8 As Object, Opcja9 As Object, Typ As MyApp_CFG_Parametry_Class.MyApp_CFG_Parametry_Enum_Typ, Opcja11 As Object, Opcja12 As Object)
-        Using Klucz = Registry.CurrentUser.CreateSubKey(Klucz_Rejestru & "\CFG\" & Baza)
-            Klucz.SetValue(Nazwa, Wartosc)
-        End Using
+        Rejestr_Ustaw("\CFG\" & Baza, Nazwa, Wartosc)
     End Sub
 
     Public Function JK_CFG_Odczytaj_Wartosc(Nazwa As String, Baza As String, Domyslna As String) As String

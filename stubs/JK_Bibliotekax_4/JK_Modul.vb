@@ -53,7 +53,11 @@ Public Module JK_Modul
     End Function
 
     Public Sub Rejestr_Zapisz(Nazwa As String, Wartosc As String)
-        Using Klucz = Registry.CurrentUser.CreateSubKey(Klucz_Rejestru)
+        Rejestr_Ustaw("", Nazwa, Wartosc)
+    End Sub
+
+    Friend Sub Rejestr_Ustaw(Podklucz As String, Nazwa As String, Wartosc As String)
+        Using Klucz = Registry.CurrentUser.CreateSubKey(Klucz_Rejestru & Podklucz)
             Klucz.SetValue(Nazwa, Wartosc)
         End Using
     End Sub
@@ -117,7 +121,6 @@ Public Module JK_Modul
             Using Wiadomosc As New MailMessage With {.From = New MailAddress(SMTP(2)), .Subject = Temat, .Body = Tresc, .IsBodyHtml = Html, .BodyEncoding = Text.Encoding.UTF8},
                   Klient As New SmtpClient(SMTP(0), Val(SMTP(1))) With {.EnableSsl = SMTP(5).ToUpper = "TAK"}
                 Wiadomosc.To.Add(New MailAddress(Adres, Nazwa))
-                If Kopia <> "" Then Wiadomosc.CC.Add(Kopia)
                 If SMTP(3) <> "" Then Klient.Credentials = New Net.NetworkCredential(SMTP(3), SMTP(4))
                 Klient.Send(Wiadomosc)
             End Using
