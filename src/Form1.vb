@@ -296,7 +296,7 @@ Public Class Form1
 
                 ' The whole recalculation runs synchronously here, before any mail is sent.
                 Button_Zapisz.PerformClick()
-                If args.Length > 2 AndAlso args(2).ToUpper = "POCZTA" Then
+                If args.Length > 3 AndAlso args(2).ToUpper = "POCZTA" Then
 
                     ' The log is closed first so the day's file can be read whole.
                     ' FileShare.ReadWrite still allows opening it if another handle remains.
@@ -321,7 +321,8 @@ Public Class Form1
                         _Tresc_maila = _Tresc_maila & TrescLOG.Replace(Chr(10), "").Replace(Chr(13), JK_Poczta_CrLF)
 
                         ' With POCZTA, the recipient address is expected as the third argument
-                        ' after the program name, as in "AUTOSTART POCZTA address".
+                        ' after the program name, as in "AUTOSTART POCZTA address"; without it,
+                        ' no mail is sent.
                         JK_Wyslij_PoczteSMTP(args(3).ToUpper.ToString().Replace(Chr(13), "").Replace(Chr(10), ""), args(3).ToString().Replace(Chr(13), "").Replace(Chr(10), ""), "", "Log statusu z aplikacji (" & Format(Now(), "yyyy-MM-dd") & ") : " & My.Application.Info.AssemblyName.Trim, _Tresc_maila, True, False, Nothing, False)
 
                     End If
