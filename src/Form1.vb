@@ -149,7 +149,8 @@ Public Class Form1
 
                                 ' Each checked limit gets its own session. The Save below runs
                                 ' only after every employee has been processed, so an exception
-                                ' part way through drops that limit's changes for this base.
+                                ' part way through drops that limit's changes for this base, and
+                                ' the error goes to the day's log.
                                 JK_OPT_Sesja = JK_OPT_Login.CreateSession
 
                                 Try
@@ -203,6 +204,7 @@ Public Class Form1
                                     oo()
                                 Catch ex As Exception
                                     oo()
+                                    LOG_Zapisz_do_LOGu("Błąd przeliczania limitu " & wiersz_Limit.Cells("DGV_LNB_Skrot").Value.ToString.Trim & " w bazie " & __OPT_Aktualna_Baza_Akronim & ": " & ex.Message, "", "Ścieżka do plików LOG")
                                 End Try
 
                             End If
