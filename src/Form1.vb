@@ -235,7 +235,7 @@ Public Class Form1
         Wczytaj_Parametry()
     End Sub
 
-    Private Sub DGV_Listy_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_Limity.CellClick
+    Private Sub DGV_Limity_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_Limity.CellClick
         If e.RowIndex > -1 Then
             If e.ColumnIndex = 0 Then
                 ' The grids edit only programmatically, so a click on column 0 flips the checkbox
@@ -248,11 +248,11 @@ Public Class Form1
 
     End Sub
 
-    Private Sub DGV_Listy_SelectionChanged(sender As Object, e As EventArgs) Handles DGV_Limity.SelectionChanged
+    Private Sub DGV_Limity_SelectionChanged(sender As Object, e As EventArgs) Handles DGV_Limity.SelectionChanged
 
     End Sub
 
-    Private Sub DGV_Listy_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_Limity.CellContentClick
+    Private Sub DGV_Limity_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_Limity.CellContentClick
         If _load Then Exit Sub
         If e.ColumnIndex = 0 And e.RowIndex > -1 Then
             ' The choice is stored per base under the limit code, as "Tak" or "Nie".
