@@ -35,7 +35,7 @@ Partial Class Form1
         Me.Label_Strefa = New System.Windows.Forms.Label()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.DGV_Limity = New System.Windows.Forms.DataGridView()
-        Me.DGV_LBN_check = New System.Windows.Forms.DataGridViewCheckBoxColumn()
+        Me.DGV_LNB_Check = New System.Windows.Forms.DataGridViewCheckBoxColumn()
         Me.DGV_LNB_LnbId = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DGV_LNB_Skrot = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DGV_LNB_Nazwa = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -124,7 +124,7 @@ Partial Class Form1
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.DGV_Limity.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.DGV_Limity.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DGV_Limity.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DGV_LBN_check, Me.DGV_LNB_LnbId, Me.DGV_LNB_Skrot, Me.DGV_LNB_Nazwa})
+        Me.DGV_Limity.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DGV_LNB_Check, Me.DGV_LNB_LnbId, Me.DGV_LNB_Skrot, Me.DGV_LNB_Nazwa})
         Me.DGV_Limity.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.DGV_Limity.EnableHeadersVisualStyles = False
         Me.DGV_Limity.GridColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
@@ -143,12 +143,12 @@ Partial Class Form1
         Me.DGV_Limity.Size = New System.Drawing.Size(563, 382)
         Me.DGV_Limity.TabIndex = 100
         '
-        'DGV_LBN_check
+        'DGV_LNB_Check
         '
-        Me.DGV_LBN_check.HeaderText = ""
-        Me.DGV_LBN_check.Name = "DGV_LBN_check"
-        Me.DGV_LBN_check.ReadOnly = True
-        Me.DGV_LBN_check.Width = 5
+        Me.DGV_LNB_Check.HeaderText = ""
+        Me.DGV_LNB_Check.Name = "DGV_LNB_Check"
+        Me.DGV_LNB_Check.ReadOnly = True
+        Me.DGV_LNB_Check.Width = 5
         '
         'DGV_LNB_LnbId
         '
@@ -359,7 +359,7 @@ Partial Class Form1
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents Button_OdswiezLP As System.Windows.Forms.Button
     Public WithEvents DGV_Limity As System.Windows.Forms.DataGridView
-    Friend WithEvents DGV_LBN_check As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DGV_LNB_Check As System.Windows.Forms.DataGridViewCheckBoxColumn
     Friend WithEvents DGV_LNB_LnbId As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DGV_LNB_Skrot As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DGV_LNB_Nazwa As System.Windows.Forms.DataGridViewTextBoxColumn

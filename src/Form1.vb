@@ -79,7 +79,7 @@ Public Class Form1
                         ' A parameter name has the form "Kod limitu^<code>", so the part after "^"
                         ' is compared with the limit code. For example, "Kod limitu^X" gives "X".
                         If Wiersz.Cells("DGV_LNB_Skrot").Value = Elem_Parametr(0).ToString.Split("^")(1) Then
-                            Wiersz.Cells("DGV_LBN_check").Value = IIf(Elem_Parametr(1).ToString.Trim.ToUpper = "TAK", True, False)
+                            Wiersz.Cells("DGV_LNB_Check").Value = IIf(Elem_Parametr(1).ToString.Trim.ToUpper = "TAK", True, False)
                         End If
                     Next
 
@@ -145,7 +145,7 @@ Public Class Form1
                         okr.SetRange(CDate(Format(Now(), "yyyy-MM-01")), CDate(Format(Now(), "yyyy-MM-") & Format(DateTime.DaysInMonth(Now().Year, Now().Month), "00")))
 
                         For Each wiersz_Limit As DataGridViewRow In DGV_Limity.Rows
-                            If wiersz_Limit.Cells("DGV_LBN_check").Value = True Then
+                            If wiersz_Limit.Cells("DGV_LNB_Check").Value = True Then
 
                                 ' Each checked limit gets its own session. The Save below runs
                                 ' only after every employee has been processed, so an exception
@@ -256,7 +256,7 @@ Public Class Form1
         If _load Then Exit Sub
         If e.ColumnIndex = 0 And e.RowIndex > -1 Then
             ' The choice is stored per base under the limit code, as "Tak" or "Nie".
-            JK_CFG_Zapisz("Kod limitu^" & sender.Rows(e.RowIndex).Cells("DGV_LNB_Skrot").Value, IIf(sender.Rows(e.RowIndex).Cells("DGV_LBN_check").Value, "Tak", "Nie"), __OPT_Aktualna_Baza, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, MyApp_CFG_Parametry_Class.MyApp_CFG_Parametry_Enum_Typ.Tekst, Nothing, Nothing)
+            JK_CFG_Zapisz("Kod limitu^" & sender.Rows(e.RowIndex).Cells("DGV_LNB_Skrot").Value, IIf(sender.Rows(e.RowIndex).Cells("DGV_LNB_Check").Value, "Tak", "Nie"), __OPT_Aktualna_Baza, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, MyApp_CFG_Parametry_Class.MyApp_CFG_Parametry_Enum_Typ.Tekst, Nothing, Nothing)
         End If
 
     End Sub

@@ -15,7 +15,7 @@ Public Class TestyForm1
         Dim Forma = Otworz()
         Assert.Equal({"False|DEMO|cdn_demo", "True|PRODUKCJA|cdn_produkcja"}, Wiersze(Forma.DGV_Bazy, "DGV_Bazy_Check", "DGV_Bazy_Akronim", "DGV_Bazy_PlikSQL"))
         Assert.True(Forma.DGV_Bazy.Rows(0).Selected)
-        Assert.Equal({"True|UW", "False|OP", "|UD'K", "|BT"}, Wiersze(Forma.DGV_Limity, "DGV_LBN_check", "DGV_LNB_Skrot"))
+        Assert.Equal({"True|UW", "False|OP", "|UD'K", "|BT"}, Wiersze(Forma.DGV_Limity, "DGV_LNB_Check", "DGV_LNB_Skrot"))
         Assert.True(Forma.SS_Gorny.Visible And Forma.SS_Dolny.Visible)
     End Sub
 
@@ -36,7 +36,7 @@ Public Class TestyForm1
         Assert.Equal("Tak", JK_CFG_Odczytaj_Wartosc("Kod limitu^OP", "cdn_demo", ""))
         Assert.Equal("", JK_CFG_Odczytaj_Wartosc("Kod limitu^OP", "cdn_produkcja", ""))
         Dim Forma = Otworz()
-        Assert.Equal({"", "True", "", ""}, Wiersze(Forma.DGV_Limity, "DGV_LBN_check"))
+        Assert.Equal({"", "True", "", ""}, Wiersze(Forma.DGV_Limity, "DGV_LNB_Check"))
         Kliknij(Forma.DGV_Limity, 1)
         Assert.Equal("Nie", JK_CFG_Odczytaj_Wartosc("Kod limitu^OP", "cdn_demo", ""))
     End Sub
@@ -47,7 +47,7 @@ Public Class TestyForm1
         Dim Forma = Otworz()
         Forma.DGV_Bazy.CurrentCell = Forma.DGV_Bazy.Rows(1).Cells(1)
         Assert.Equal({"cdn_produkcja", "PRODUKCJA"}, {__OPT_Aktualna_Baza, __OPT_Aktualna_Baza_Akronim})
-        Assert.Equal({"|UW", "|OP", "|UD'K", "|BT", "True|SZ"}, Wiersze(Forma.DGV_Limity, "DGV_LBN_check", "DGV_LNB_Skrot"))
+        Assert.Equal({"|UW", "|OP", "|UD'K", "|BT", "True|SZ"}, Wiersze(Forma.DGV_Limity, "DGV_LNB_Check", "DGV_LNB_Skrot"))
     End Sub
 
     <Fact>
@@ -55,7 +55,7 @@ Public Class TestyForm1
         Dim Forma = Otworz()
         Zapisz("Kod limitu^BT", "Tak", "cdn_demo")
         Forma.Button_OdswiezLP.PerformClick()
-        Assert.Equal({"", "", "", "True"}, Wiersze(Forma.DGV_Limity, "DGV_LBN_check"))
+        Assert.Equal({"", "", "", "True"}, Wiersze(Forma.DGV_Limity, "DGV_LNB_Check"))
     End Sub
 
     ' Behind the licence check, which only a test's own call passes.
