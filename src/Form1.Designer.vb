@@ -32,7 +32,7 @@ Partial Class Form1
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Me.Button_Zapisz = New System.Windows.Forms.Button()
-        Me.Label_Strefa = New System.Windows.Forms.Label()
+        Me.Label_Limity = New System.Windows.Forms.Label()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.DGV_Limity = New System.Windows.Forms.DataGridView()
         Me.DGV_LNB_Check = New System.Windows.Forms.DataGridViewCheckBoxColumn()
@@ -79,21 +79,21 @@ Partial Class Form1
         Me.Button_Zapisz.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
         Me.Button_Zapisz.UseVisualStyleBackColor = True
         '
-        'Label_Strefa
+        'Label_Limity
         '
-        Me.Label_Strefa.AutoSize = True
-        Me.Label_Strefa.Location = New System.Drawing.Point(3, 0)
-        Me.Label_Strefa.Name = "Label_Strefa"
-        Me.Label_Strefa.Size = New System.Drawing.Size(102, 13)
-        Me.Label_Strefa.TabIndex = 93
-        Me.Label_Strefa.Text = "Limity nieobecności:"
+        Me.Label_Limity.AutoSize = True
+        Me.Label_Limity.Location = New System.Drawing.Point(3, 0)
+        Me.Label_Limity.Name = "Label_Limity"
+        Me.Label_Limity.Size = New System.Drawing.Size(102, 13)
+        Me.Label_Limity.TabIndex = 93
+        Me.Label_Limity.Text = "Limity nieobecności:"
         '
         'Panel2
         '
         Me.Panel2.BackColor = System.Drawing.Color.Transparent
         Me.Panel2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.Panel2.Controls.Add(Me.DGV_Limity)
-        Me.Panel2.Controls.Add(Me.Label_Strefa)
+        Me.Panel2.Controls.Add(Me.Label_Limity)
         Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel2.Location = New System.Drawing.Point(0, 0)
         Me.Panel2.Margin = New System.Windows.Forms.Padding(4, 6, 4, 4)
@@ -354,7 +354,7 @@ Partial Class Form1
 
     End Sub
     Public WithEvents Button_Zapisz As System.Windows.Forms.Button
-    Friend WithEvents Label_Strefa As System.Windows.Forms.Label
+    Friend WithEvents Label_Limity As System.Windows.Forms.Label
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents Button_OdswiezLP As System.Windows.Forms.Button
