@@ -310,7 +310,7 @@ Public Class Form1
 
                         Dim TrescLOG As String = ""
                         Using PlikLOG As New IO.FileStream(JK_LastChar(_Sciezka_do_pliku_LOG, "\") & "LOG_JK_KiP_Przelicz_Limity_" & Format(Now(), "yyyy_MM_dd") & ".txt", IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
-                            Using Czytnik As New System.IO.StreamReader(CType(PlikLOG, System.IO.Stream))
+                            Using Czytnik As New System.IO.StreamReader(PlikLOG)
                                 TrescLOG = Czytnik.ReadToEnd
                             End Using
                         End Using
@@ -320,12 +320,12 @@ Public Class Form1
 
                         ' Line feeds are dropped and each carriage return becomes one mail line
                         ' break, so a CRLF pair yields a single break.
-                        _Tresc_maila = _Tresc_maila & TrescLOG.Replace(Chr(10), "").Replace(Chr(13), JK_Poczta_CrLF)
+                        _Tresc_maila = _Tresc_maila & TrescLOG.Replace(vbLf, "").Replace(vbCr, JK_Poczta_CrLF)
 
                         ' With POCZTA, the recipient address is expected as the third argument
                         ' after the program name, as in "AUTOSTART POCZTA address"; without it,
                         ' no mail is sent.
-                        JK_Wyslij_PoczteSMTP(args(3).ToUpper.ToString().Replace(Chr(13), "").Replace(Chr(10), ""), args(3).ToString().Replace(Chr(13), "").Replace(Chr(10), ""), "", "Log statusu z aplikacji (" & Format(Now(), "yyyy-MM-dd") & ") : " & My.Application.Info.AssemblyName.Trim, _Tresc_maila, True, False, Nothing, False)
+                        JK_Wyslij_PoczteSMTP(args(3).ToUpper.Replace(vbCr, "").Replace(vbLf, ""), args(3).Replace(vbCr, "").Replace(vbLf, ""), "", "Log statusu z aplikacji (" & Format(Now(), "yyyy-MM-dd") & ") : " & My.Application.Info.AssemblyName.Trim, _Tresc_maila, True, False, Nothing, False)
 
                     End If
 
